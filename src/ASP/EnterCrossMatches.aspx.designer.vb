@@ -9,6 +9,7 @@ Namespace ASP
 <System.Runtime.CompilerServices.CompilerGlobalScope()>
 Public Class bloodbank_entercrossmatches_aspx
     Inherits Global.BloodBank_EnterCrossMatches
+    Implements System.Web.SessionState.IRequiresSessionState
 
     Private Shared __initialized As Boolean
     Private Shared __stringResource As Object
@@ -1124,7 +1125,7 @@ Public Class bloodbank_entercrossmatches_aspx
         UPDpanel = panel
         panel.ContentTemplate = New CompiledTemplateBuilder(New BuildTemplateMethod(AddressOf __BuildControl__control8))
         panel.ID = "UPDpanel"
-        CType(panel, IAttributeAccessor).SetAttribute("style", "width: 100%; height: 100%; box-sizing:border-box;")
+        If TypeOf CObj(panel) Is IAttributeAccessor Then CType(CObj(panel), IAttributeAccessor).SetAttribute("style", "width: 100%; height: 100%; box-sizing:border-box;")
         Return panel
     End Function
 
