@@ -6,10 +6,10 @@ INSERT INTO departments VALUES
     ('D03', 'Pathology');
 
 INSERT INTO doctors VALUES
-    ('DR01', 'Dr. Anil Kumar', 'D01'),
-    ('DR02', 'Dr. Meera Nair', 'D02'),
-    ('DR03', 'Dr. Joseph Mathew', 'D03'),
-    ('DR04', 'Dr. Lakshmi Rao', 'D03');
+    ('DR01', 'Dr. Anil Kumar', 'D01', false),
+    ('DR02', 'Dr. Meera Nair', 'D02', false),
+    ('DR03', 'Dr. Joseph Mathew', 'D03', true),
+    ('DR04', 'Dr. Lakshmi Rao', 'D03', true);
 
 -- P1002 is not admitted; P1003 has no gender and no date of birth.
 INSERT INTO patients VALUES
@@ -41,6 +41,19 @@ INSERT INTO blood_request_components VALUES
     ('R001', 'C02', NULL, 1),
     ('R002', 'C01', NULL, 1),
     ('R003', 'C01', NULL, 1);
+
+-- Expiry dates count from the day the sample is loaded. BG1001 is assigned to R001, BG1005 has
+-- expired and BG2001 is cross-matched for R002 below.
+INSERT INTO blood_bags VALUES
+    ('BG1001', '1', 'C01', 'B+', 'R1', 'S-1001', current_date + 30, 'R001'),
+    ('BG1002', '1', 'C01', 'B+', 'R1', 'S-1002', current_date + 35, NULL),
+    ('BG1003', '1', 'C01', 'O+', 'R2', 'S-1003', current_date + 20, NULL),
+    ('BG1004', '1', 'C01', 'A-', 'R3', 'S-1004', current_date + 25, NULL),
+    ('BG1005', '1', 'C01', 'B+', 'R1', 'S-1005', current_date - 5, NULL),
+    ('BG2001', '1', 'C01', 'O+', 'R2', 'S-2001', current_date + 15, NULL),
+    ('BG3001', '1', 'C02', 'B+', 'F1', 'S-3001', current_date + 300, NULL),
+    ('BG3002', '1', 'C02', 'AB+', 'F1', 'S-3002', current_date + 280, NULL),
+    ('BG4001', '1', 'C03', 'B+', 'P1', 'S-4001', current_date + 4, NULL);
 
 INSERT INTO cross_match_parameters VALUES
     ('C', 'Compatible'),

@@ -8,7 +8,8 @@ CREATE TABLE departments (
 CREATE TABLE doctors (
     doc_code text PRIMARY KEY,
     doc_name text NOT NULL,
-    dpc_code text REFERENCES departments
+    dpc_code text REFERENCES departments,
+    is_pathologist boolean NOT NULL DEFAULT false
 );
 
 CREATE TABLE patients (
@@ -57,6 +58,17 @@ CREATE TABLE blood_request_components (
     PRIMARY KEY (request_code, comp_code)
 );
 
+CREATE TABLE blood_bags (
+    bag_no text PRIMARY KEY,
+    ho_code text NOT NULL,
+    comp_code text NOT NULL REFERENCES components,
+    blood_group text NOT NULL,
+    rack text,
+    segment_no text,
+    expiry_date date NOT NULL,
+    assigned_request_code text REFERENCES blood_requests
+);
+
 CREATE TABLE cross_match_parameters (
     bcmp_value char(1) PRIMARY KEY,
     bcmp_name text NOT NULL
@@ -85,7 +97,7 @@ CREATE TABLE cross_match_entries (
     comp_code text NOT NULL REFERENCES components,
     comp_type text,
     pint_no integer NOT NULL,
-    bag_no text NOT NULL,
+    bag_no text NOT NULL REFERENCES blood_bags,
     saline_major text,
     saline_minor text,
     bovine_major text,

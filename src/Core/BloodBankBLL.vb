@@ -79,5 +79,64 @@ Namespace Cylaza.Mediware.CAS.Core
                            "pathologist = @pathologist, doctor = @doctor, remarks = @remarks, updated_by = @user, updated_at = now() " &
                            "WHERE cross_match_code::text = @code AND ho_code = @ho", values) > 0
         End Function
+
+        ''' <summary>
+        ''' The components requested in the request (all components when allComponents is set) whose
+        ''' name holds the term, each with its type code (NA when none), the requested pints and the
+        ''' next pint number: the count already cross-matched for the request and component plus one.
+        ''' </summary>
+        Public Function GetCrossMatchComponents(ByVal requestCode As String, ByVal hoCode As String, ByVal term As String, ByVal allComponents As Boolean) As DataTable
+            Return Query("SELECT c.comp_code, c.comp_name, coalesce(rc.type_code, 'NA') AS type_code, coalesce(rc.pints, 0) AS pints, " &
+                         "(SELECT count(*) FROM cross_match_entries e WHERE e.request_code = @request AND e.ho_code = @ho " &
+                         " AND e.comp_code = c.comp_code) + 1 AS next_pint " &
+                         "FROM components c LEFT JOIN blood_request_components rc ON rc.comp_code = c.comp_code AND rc.request_code = @request " &
+                         "WHERE (@all OR rc.request_code IS NOT NULL) AND c.comp_name ILIKE '%' || @term || '%' ORDER BY c.comp_name",
+                         "request", requestCode, "ho", hoCode, "term", term, "all", allComponents)
+        End Function
+
+        ''' <summary>
+        ''' Unexpired bags of the component, not cross-matched yet, whose number holds the term: of the
+        ''' blood group only unless otherGroups, and assigned to the request only when assignedOnly.
+        ''' </summary>
+        Public Function GetCrossMatchBags(ByVal componentCode As String, ByVal hoCode As String, ByVal requestCode As String, ByVal bloodGroup As String,
+                                          ByVal otherGroups As Boolean, ByVal assignedOnly As Boolean, ByVal term As String) As DataTable
+            Return Query("SELECT b.bag_no, b.rack, b.expiry_date, b.blood_group, b.segment_no FROM blood_bags b " &
+                         "WHERE b.ho_code = @ho AND b.comp_code = @component AND b.expiry_date >= current_date " &
+                         "AND NOT EXISTS (SELECT 1 FROM cross_match_entries e WHERE e.bag_no = b.bag_no) " &
+                         "AND (@otherGroups OR b.blood_group = @group) AND (NOT @assigned OR b.assigned_request_code = @request) " &
+                         "AND b.bag_no ILIKE '%' || @term || '%' ORDER BY b.expiry_date, b.bag_no",
+                         "ho", hoCode, "component", componentCode, "otherGroups", otherGroups, "group", bloodGroup,
+                         "assigned", assignedOnly, "request", requestCode, "term", term)
+        End Function
+
+        ''' <summary>Doctors (pathologists only when pathologistsOnly) found by name or code.</summary>
+        Public Function GetDoctors(ByVal term As String, ByVal pathologistsOnly As Boolean) As DataTable
+            Return Query("SELECT doc_code AS code, doc_name AS name FROM doctors WHERE (is_pathologist OR NOT @pathologists) " &
+                         "AND (doc_name ILIKE '%' || @term || '%' OR doc_code ILIKE @term || '%') ORDER BY doc_name",
+                         "pathologists", pathologistsOnly, "term", term)
+        End Function
+
+        ''' <summary>Lab technicians found by name or code.</summary>
+        Public Function GetLabTechnicians(ByVal term As String) As DataTable
+            Return Query("SELECT lt_code AS code, ltc_desc AS name FROM lab_technicians " &
+                         "WHERE ltc_desc ILIKE '%' || @term || '%' OR lt_code ILIKE @term || '%' ORDER BY ltc_desc", "term", term)
+        End Function
+
+        ''' <summary>
+        ''' The entry with that code, with its component's name and requested pints, its bag's details
+        ''' and the names of its approvers and of the technician who processed it.
+        ''' </summary>
+        Public Function GetCrossMatchEntry(ByVal crossMatchCode As String, ByVal hoCode As String) As DataTable
+            Return Query("SELECT e.comp_code, c.comp_name, e.comp_type, coalesce(rc.pints, 0) AS pints, e.pint_no, e.bag_no, b.rack, " &
+                         "b.expiry_date, b.blood_group, b.segment_no, e.saline_major, e.saline_minor, e.bovine_major, e.bovine_minor, " &
+                         "e.combs_major, e.combs_minor, e.igg_antibodies, e.processed_date, e.processed_by, lt.ltc_desc AS processed_by_name, " &
+                         "e.pathologist, pa.doc_name AS pathologist_name, e.doctor, dr.doc_name AS doctor_name, e.remarks " &
+                         "FROM cross_match_entries e JOIN components c ON c.comp_code = e.comp_code " &
+                         "JOIN blood_bags b ON b.bag_no = e.bag_no " &
+                         "LEFT JOIN blood_request_components rc ON rc.request_code = e.request_code AND rc.comp_code = e.comp_code " &
+                         "LEFT JOIN lab_technicians lt ON lt.lt_code = e.processed_by " &
+                         "LEFT JOIN doctors pa ON pa.doc_code = e.pathologist LEFT JOIN doctors dr ON dr.doc_code = e.doctor " &
+                         "WHERE e.cross_match_code::text = @code AND e.ho_code = @ho", "code", crossMatchCode, "ho", hoCode)
+        End Function
     End Class
 End Namespace
