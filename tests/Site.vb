@@ -2,6 +2,7 @@ Imports System.IO
 Imports System.Net
 Imports System.Net.Http
 Imports System.Text.RegularExpressions
+Imports System.Web.Script.Serialization
 Imports System.Xml.Linq
 Imports Npgsql
 
@@ -39,6 +40,12 @@ Public Module Site
 
     Public Function OpenForm(ByVal client As HttpClient, ByVal requestCode As String, Optional ByVal editVal As String = "") As String
         Return client.GetStringAsync(FormUrl(requestCode, editVal)).Result
+    End Function
+
+    ''' <summary>The rows CrossMatchLookup.ashx answers to the query.</summary>
+    Public Function Lookup(ByVal query As String) As List(Of Dictionary(Of String, Object))
+        Dim json As String = NewClient().GetStringAsync(BaseUrl & "/BloodBank/CrossMatchLookup.ashx?" & query).Result
+        Return New JavaScriptSerializer().Deserialize(Of List(Of Dictionary(Of String, Object)))(json)
     End Function
 
     ''' <summary>The value of the input or the text of the textarea with that id.</summary>
