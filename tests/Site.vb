@@ -48,6 +48,38 @@ Public Module Site
         Return New JavaScriptSerializer().Deserialize(Of List(Of Dictionary(Of String, Object)))(json)
     End Function
 
+    ''' <summary>
+    ''' Clicks Save as the UpdatePanel does, by an async postback of the form's fields (disabled ones
+    ''' too, as Mono's client script sends them) with the changes made; Nothing unchecks a checkbox.
+    ''' Returns the delta, which holds the scripts the server registered.
+    ''' </summary>
+    Public Function Save(ByVal client As HttpClient, ByVal url As String, ByVal html As String, ByVal changes As Dictionary(Of String, String)) As String
+        Dim fields As New Dictionary(Of String, String)
+        For Each tag As Match In Regex.Matches(html, "<input[^>]*>")
+            Dim attribute = Function(name As String) WebUtility.HtmlDecode(Regex.Match(tag.Value, "\b" & name & "=""([^""]*)""").Groups(1).Value)
+            Dim type As String = attribute("type")
+            If type = "button" OrElse type = "submit" OrElse (type = "checkbox" AndAlso attribute("checked") = "") Then Continue For
+            fields(attribute("name")) = If(type = "checkbox", "on", attribute("value"))
+        Next
+        For Each list As Match In Regex.Matches(html, "<select[^>]*\bname=""([^""]*)""[^>]*>(.*?)</select>", RegexOptions.Singleline)
+            Dim selected As Match = Regex.Match(list.Groups(2).Value, "<option selected=""selected"" value=""([^""]*)""")
+            If Not selected.Success Then selected = Regex.Match(list.Groups(2).Value, "<option value=""([^""]*)""")
+            fields(list.Groups(1).Value) = selected.Groups(1).Value
+        Next
+        For Each area As Match In Regex.Matches(html, "<textarea[^>]*\bname=""([^""]*)""[^>]*>([^<]*)</textarea>")
+            fields(area.Groups(1).Value) = WebUtility.HtmlDecode(area.Groups(2).Value)
+        Next
+        For Each change In changes
+            If change.Value Is Nothing Then fields.Remove(change.Key) Else fields(change.Key) = change.Value
+        Next
+        fields("ScriptManager1") = "UPDpanel|btnRegistration"
+        fields("__EVENTTARGET") = "btnRegistration"
+        fields("__ASYNCPOST") = "true"
+        Dim request As New HttpRequestMessage(HttpMethod.Post, url) With {.Content = New FormUrlEncodedContent(fields)}
+        request.Headers.Add("X-MicrosoftAjax", "Delta=true")
+        Return client.SendAsync(request).Result.Content.ReadAsStringAsync().Result
+    End Function
+
     ''' <summary>The value of the input or the text of the textarea with that id.</summary>
     Public Function Value(ByVal html As String, ByVal id As String) As String
         Dim area As Match = Regex.Match(html, "<textarea[^>]*\bid=""" & id & """[^>]*>([^<]*)</textarea>")
