@@ -7,7 +7,7 @@ Namespace Cylaza.Mediware.CAS.Core
     ''' </summary>
     Friend Module Database
         Friend Function Query(ByVal sql As String, ByVal ParamArray parameters() As Object) As DataTable
-            Using connection As New NpgsqlConnection(ConfigurationManager.ConnectionStrings("BloodBank").ConnectionString)
+            Using connection As NpgsqlConnection = NewConnection()
                 ' The table is named so that it can be kept in ViewState.
                 Dim table As New DataTable("Result")
                 Using adapter As New NpgsqlDataAdapter(CreateCommand(connection, sql, parameters))
@@ -18,10 +18,14 @@ Namespace Cylaza.Mediware.CAS.Core
         End Function
 
         Friend Function Execute(ByVal sql As String, ByVal ParamArray parameters() As Object) As Integer
-            Using connection As New NpgsqlConnection(ConfigurationManager.ConnectionStrings("BloodBank").ConnectionString)
+            Using connection As NpgsqlConnection = NewConnection()
                 connection.Open()
                 Return CreateCommand(connection, sql, parameters).ExecuteNonQuery()
             End Using
+        End Function
+
+        Private Function NewConnection() As NpgsqlConnection
+            Return New NpgsqlConnection(ConfigurationManager.ConnectionStrings("BloodBank").ConnectionString)
         End Function
 
         Private Function CreateCommand(ByVal connection As NpgsqlConnection, ByVal sql As String, ByVal parameters() As Object) As NpgsqlCommand
