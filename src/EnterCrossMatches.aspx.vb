@@ -209,7 +209,7 @@ Public Class BloodBank_EnterCrossMatches
 
                     ' A non-empty EditVal puts the screen in edit mode. Component and bag are then
                     ' locked, and the value is passed as the edit code when saving.
-                    If Not (Request("EditVal").ToString.Trim.Length > 0) Then
+                    If Not (Trim(Request("EditVal")).Length > 0) Then
                         hidEditval.Value = ""
                         RunScript("$('#txtComponent').removeAttr('disabled');")
                         RunScript("$('#txtBagNo').removeAttr('disabled');")

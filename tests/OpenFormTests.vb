@@ -24,12 +24,14 @@ Public Class OpenFormTests
 
     <Fact>
     Public Sub ListsTheTestResultsAfterSelectAndIgGAsPositiveOrNegetive()
-        Dim html As String = OpenForm(NewClient(), "R001")
         Dim results() As String = {"--Select=--Select", "C=Compatible", "I=Incompatible", "W=Weakly Reactive"}
-        For Each list In {"DRPsalineMajor", "DRPsalineMinor", "DRPbovineMajor", "DRPbovineMinor", "DRPcombsMajor", "DRPcombsMinor"}
-            Assert.Equal(results, Options(html, list))
+        ' A new entry is also opened without EditVal in the address.
+        For Each html In {OpenForm(NewClient(), "R001"), NewClient().GetStringAsync(BaseUrl & "/BloodBank/EnterCrossMatches.aspx?RequestCode=R001").Result}
+            For Each list In {"DRPsalineMajor", "DRPsalineMinor", "DRPbovineMajor", "DRPbovineMinor", "DRPcombsMajor", "DRPcombsMinor"}
+                Assert.Equal(results, Options(html, list))
+            Next
+            Assert.Equal({"--Select=--Select", "Positive=Positive", "Negetive=Negetive"}, Options(html, "drpIgGAntibodies"))
         Next
-        Assert.Equal({"--Select=--Select", "Positive=Positive", "Negetive=Negetive"}, Options(html, "drpIgGAntibodies"))
     End Sub
 
     <Fact>
