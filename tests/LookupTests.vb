@@ -50,6 +50,8 @@ Public Class LookupTests
         Assert.Equal({"Dr. Lakshmi Rao"}, Column(Lookup("lookup=doctor&term=DR04"), "name"))
         Assert.Equal({"102"}, Column(Lookup("lookup=technician&term=anitha"), "code"))
         Assert.Equal({"Suresh Babu"}, Column(Lookup("lookup=technician&term=101"), "name"))
+        ' The Processed By field lets the technician's name be typed.
+        Assert.DoesNotMatch("id=""txtProcessedBy""[^>]*NumbersOnly", OpenForm(NewClient(), "R001"))
     End Sub
 
     <Fact>

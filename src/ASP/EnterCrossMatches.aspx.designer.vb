@@ -870,7 +870,6 @@ Public Class bloodbank_entercrossmatches_aspx
         CType(input, IAttributeAccessor).SetAttribute("placeholder", "Processed By")
         CType(input, IAttributeAccessor).SetAttribute("style", "color: Navy; width: 95%;")
         CType(input, IAttributeAccessor).SetAttribute("autocomplete", "off")
-        CType(input, IAttributeAccessor).SetAttribute("onkeypress", "return NumbersOnly(event);")
         CType(input, IAttributeAccessor).SetAttribute("class", "NewText Mandatory")
         Return input
     End Function
