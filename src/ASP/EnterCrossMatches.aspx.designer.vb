@@ -376,8 +376,7 @@ Public Class bloodbank_entercrossmatches_aspx
         list.ApplyStyleSheetSkin(Me)
         list.ID = "DRPsalineMajor"
         list.CssClass = "Mandatory PrimeItems"
-        Dim width As New Unit(113.0R, UnitType.Pixel)
-        list.Width = width
+        list.Width = New Unit(113.0R, UnitType.Pixel)
         Return list
     End Function
 
@@ -388,8 +387,7 @@ Public Class bloodbank_entercrossmatches_aspx
         list.ApplyStyleSheetSkin(Me)
         list.ID = "DRPsalineMinor"
         list.CssClass = "PrimeItems"
-        Dim width As New Unit(113.0R, UnitType.Pixel)
-        list.Width = width
+        list.Width = New Unit(113.0R, UnitType.Pixel)
         Return list
     End Function
 
@@ -400,8 +398,7 @@ Public Class bloodbank_entercrossmatches_aspx
         list.ApplyStyleSheetSkin(Me)
         list.ID = "DRPbovineMajor"
         list.CssClass = "Mandatory PrimeItems"
-        Dim width As New Unit(113.0R, UnitType.Pixel)
-        list.Width = width
+        list.Width = New Unit(113.0R, UnitType.Pixel)
         Return list
     End Function
 
@@ -412,8 +409,7 @@ Public Class bloodbank_entercrossmatches_aspx
         list.ApplyStyleSheetSkin(Me)
         list.ID = "DRPbovineMinor"
         list.CssClass = "PrimeItems"
-        Dim width As New Unit(113.0R, UnitType.Pixel)
-        list.Width = width
+        list.Width = New Unit(113.0R, UnitType.Pixel)
         Return list
     End Function
 
@@ -424,8 +420,7 @@ Public Class bloodbank_entercrossmatches_aspx
         list.ApplyStyleSheetSkin(Me)
         list.ID = "DRPcombsMajor"
         list.CssClass = "Mandatory PrimeItems"
-        Dim width As New Unit(113.0R, UnitType.Pixel)
-        list.Width = width
+        list.Width = New Unit(113.0R, UnitType.Pixel)
         Return list
     End Function
 
@@ -436,8 +431,7 @@ Public Class bloodbank_entercrossmatches_aspx
         list.ApplyStyleSheetSkin(Me)
         list.ID = "DRPcombsMinor"
         list.CssClass = "PrimeItems"
-        Dim width As New Unit(113.0R, UnitType.Pixel)
-        list.Width = width
+        list.Width = New Unit(113.0R, UnitType.Pixel)
         Return list
     End Function
 
@@ -449,8 +443,7 @@ Public Class bloodbank_entercrossmatches_aspx
         list.CssClass = "PrimeItems"
         list.ID = "drpIgGAntibodies"
         CType(list, IAttributeAccessor).SetAttribute("style", "margin-left: -2px;")
-        Dim width As New Unit(113.0R, UnitType.Pixel)
-        list.Width = width
+        list.Width = New Unit(113.0R, UnitType.Pixel)
         Return list
     End Function
 
@@ -1124,7 +1117,7 @@ Public Class bloodbank_entercrossmatches_aspx
         UPDpanel = panel
         panel.ContentTemplate = New CompiledTemplateBuilder(New BuildTemplateMethod(AddressOf __BuildControl__control8))
         panel.ID = "UPDpanel"
-        If TypeOf CObj(panel) Is IAttributeAccessor Then CType(CObj(panel), IAttributeAccessor).SetAttribute("style", "width: 100%; height: 100%; box-sizing:border-box;")
+        If TypeOf panel Is IAttributeAccessor Then CType(panel, IAttributeAccessor).SetAttribute("style", "width: 100%; height: 100%; box-sizing:border-box;")
         Return panel
     End Function
 
