@@ -292,8 +292,8 @@ Public Class BloodBank_EnterCrossMatches
             ' The label mirrors the hidden segment number, which the client sets.
             lblSegmentNo.InnerText = hidsegmentNo.Value
         Catch ex As Exception
-            Dim gen1 As New GenFunction
-            gen1.AddToLogFile("Method : " & System.Reflection.MethodBase.GetCurrentMethod().Name & " , Exception: " & ex.Message & " Exception Path : " & System.Web.HttpContext.Current.Request.RawUrl, ex, "", "")
+            Dim gen As New GenFunction
+            gen.AddToLogFile("Method : " & System.Reflection.MethodBase.GetCurrentMethod().Name & " , Exception: " & ex.Message & " Exception Path : " & System.Web.HttpContext.Current.Request.RawUrl, ex, "", "")
 
         End Try
     End Sub
